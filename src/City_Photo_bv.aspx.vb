@@ -206,8 +206,10 @@ Public Class City_Photo_bv
                 Page_Terminate("login.aspx")
             End If
             If Not Security.CanList Then ' List permission
-                ' With an empty URL Page_Terminate cleans up but does not redirect.
+                ' With an empty URL Page_Terminate cleans up but does not redirect, so the
+                ' response ends here.
                 Page_Terminate("")
+                ew_End()
             End If
             ' User ID security
 

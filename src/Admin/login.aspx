@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="true" CodeFile="login.aspx.vb" Inherits="login" CodePage="65001" %>
