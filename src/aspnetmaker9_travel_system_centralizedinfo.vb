@@ -15,6 +15,11 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     ' Table objects of this page
     Public Property City As cCity
     Public Property Users As cUsers
+    Public Property Company As cCompany
+    Public Property CompanyBranch As cCompanyBranch
+    Public Shadows Property Application As cApplication
+    Public Property CompanyApplicationServices As cCompanyApplicationServices
+    Public Property CompanyFAQ As cCompanyFAQ
 
     '
     ' Per-request state, kept in HttpContext.Items so that requests never share it

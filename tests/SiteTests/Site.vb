@@ -97,6 +97,13 @@ Public Class Browser
         Return [Get](page).Content.ReadAsByteArrayAsync().Result
     End Function
 
+    ' A browser logged in as a new administrator
+    Public Shared Function Admin() As Browser
+        Dim browser As New Browser()
+        browser.Login(NewUser(-1))
+        Return browser
+    End Function
+
     Public Function Login(user As String, Optional password As String = "pw", Optional remember As Boolean = False) As HttpResponseMessage
         Return Post("login.aspx", "username", user, "password", password, "rememberme", If(remember, "a", ""))
     End Function

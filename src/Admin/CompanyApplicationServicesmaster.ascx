@@ -1,0 +1,1 @@
+<%@ Control Language="VB" EnableViewState="false" Inherits="CompanyApplicationServicesmaster" %>
