@@ -20,6 +20,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     Public Shadows Property Application As cApplication
     Public Property CompanyApplicationServices As cCompanyApplicationServices
     Public Property CompanyFAQ As cCompanyFAQ
+    Public Property ApplicationPhoto As cApplicationPhoto
 
     '
     ' Per-request state, kept in HttpContext.Items so that requests never share it

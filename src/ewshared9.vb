@@ -78,6 +78,37 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Return HttpUtility.HtmlEncode(Convert.ToString(value))
     End Function
 
+    Public Shared Function ew_CheckInteger(ByVal value As Object) As Boolean
+        Return Text.RegularExpressions.Regex.IsMatch(Convert.ToString(value), "^[+-]?\d+$")
+    End Function
+
+    Public Shared Function ew_SameStr(ByVal v1 As Object, ByVal v2 As Object) As Boolean
+        Return Convert.ToString(v1).Trim() = Convert.ToString(v2).Trim()
+    End Function
+
+    Public Shared Function ew_IsArrayList(ByVal value As Object) As Boolean
+        Return TypeOf value Is ArrayList
+    End Function
+
+    ' Text for a JavaScript string in double quotes
+    Public Shared Function ew_JsEncode2(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("\", "\\").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n")
+    End Function
+
+    Public Shared Function ew_AppendClass(ByVal cls As String, ByVal addcls As String) As String
+        If ew_Empty(addcls) Then Return cls
+        If ew_Empty(cls) Then Return addcls
+        Return cls & " " & addcls
+    End Function
+
+    ' Copy the attributes of values (if any) into attrs
+    Public Shared Sub ew_SetAttr(ByVal attrs As Hashtable, ByVal values As Hashtable)
+        If values Is Nothing Then Return
+        For Each key As Object In values.Keys
+            attrs(key) = values(key)
+        Next
+    End Sub
+
     ' Resize an image to width x height; a size of 0 keeps the proportions of the other one
     Public Shared Function ew_ResizeBinary(ByRef filedata As Byte(), ByRef width As Integer, ByRef height As Integer, Optional ByVal interpolation As Integer = 1) As Boolean
         If width <= 0 AndAlso height <= 0 Then Return False

@@ -30,6 +30,17 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Public CurrentFilter As String = ""
         Public Fields As New List(Of cField)
         Public KeyField As cField
+        Public CurrentMode As String = ""
+        Public CurrentAction As String = ""
+        Public EventCancelled As Boolean = False
+        Public Export As String = ""
+        Public GridAddRowCount As Integer = 5
+        Public AllowAddDeleteRow As Boolean = True
+        Public TableCustomInnerHtml As String = ""
+        Public RowType As Integer
+        Public RowAttrs As New Hashtable
+        Public CssClass As String = ""
+        Public CssStyle As String = ""
 
         Public Sub New(ByVal ATableVar As String, ByVal ATableName As String)
             TableVar = ATableVar
@@ -52,6 +63,31 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                 Return TableName
             End Get
         End Property
+
+        ' Attributes of the current row, with its CSS class and style
+        Public ReadOnly Property RowAttributes() As String
+            Get
+                Dim attrs As Hashtable = CType(RowAttrs.Clone(), Hashtable)
+                attrs("class") = ew_AppendClass(Convert.ToString(attrs("class")), CssClass)
+                attrs("style") = CssStyle
+                Return ew_AttributesString(attrs)
+            End Get
+        End Property
+
+        Public Sub ResetAttrs()
+            RowAttrs.Clear()
+            For Each fld As cField In Fields
+                fld.CellAttrs.Clear()
+                fld.ViewAttrs.Clear()
+                fld.EditAttrs.Clear()
+                fld.LinkAttrs.Clear()
+            Next
+        End Sub
+
+        ' The grids are not sorted by the user, so no column has a sort URL
+        Public Function SortUrl(ByVal fld As cField) As String
+            Return ""
+        End Function
 
         ' Filter on the key; a key that is not a number matches no row
         Public ReadOnly Property KeyFilter() As String
@@ -99,6 +135,49 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             Next
         End Sub
 
+        ' Edit values of the fields: the options of a lookup, else the encoded current value
+        Public Sub RenderEditValues()
+            For Each fld As cField In Fields
+                If ew_NotEmpty(fld.LookupTable) Then
+                    fld.EditValue = fld.LookupList()
+                Else
+                    fld.EditValue = ew_HtmlEncode(fld.CurrentValue)
+                End If
+            Next
+        End Sub
+
+        ' Fields written by InsertRow and UpdateRow
+        Private Function EditFields() As List(Of cField)
+            Return Fields.FindAll(Function(fld) fld IsNot KeyField AndAlso fld.FldDataType <> EW_DATATYPE_BLOB)
+        End Function
+
+        ' Insert the current values as a new row
+        Public Sub InsertRow()
+            Dim flds As List(Of cField) = EditFields()
+            Dim names As New List(Of String), values As New List(Of Object)
+            For Each fld As cField In flds
+                names.Add("@p" & values.Count)
+                values.Add(fld.DbValue)
+            Next
+            Conn.Execute("INSERT INTO [" & TableName & "] (" & String.Join(", ", flds.ConvertAll(Function(fld) fld.FldExpression)) & ") VALUES (" & String.Join(", ", names) & ")", values.ToArray())
+        End Sub
+
+        ' Update the row of the current key with the current values
+        Public Sub UpdateRow()
+            Dim sets As New List(Of String), values As New List(Of Object)
+            For Each fld As cField In EditFields()
+                sets.Add(fld.FldExpression & " = @p" & values.Count)
+                values.Add(fld.DbValue)
+            Next
+            values.Add(KeyField.DbValue)
+            Conn.Execute("UPDATE [" & TableName & "] SET " & String.Join(", ", sets) & " WHERE " & KeyField.FldExpression & " = @p" & (values.Count - 1), values.ToArray())
+        End Sub
+
+        ' Delete the row of the current key
+        Public Sub DeleteRow()
+            Conn.Execute("DELETE FROM [" & TableName & "] WHERE " & KeyField.FldExpression & " = @p0", KeyField.DbValue)
+        End Sub
+
         ' The table object holds no connection or reader
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
@@ -114,11 +193,17 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Public FldDataType As Integer
         Public LookupTable As String
         Public LookupDisplayField As String
+        Public Required As Boolean = False
+        Public Visible As Boolean = True
+        Public Sort As String = ""
         Public CurrentValue As Object
         Public OldValue As Object
         Public ViewValue As Object
+        Public EditValue As Object
+        Public SessionValue As String = ""
         Public CellAttrs As New Hashtable
         Public ViewAttrs As New Hashtable
+        Public EditAttrs As New Hashtable
         Public LinkAttrs As New Hashtable
 
         Public Sub New(ByVal ATblVar As String, ByVal AFldName As String, ByVal AFldDataType As Integer)
@@ -140,6 +225,40 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Get
         End Property
 
+        ' Message for a value that is not an integer
+        Public ReadOnly Property FldErrMsg() As String
+            Get
+                Return Language.Phrase("IncorrectInteger") & " - " & FldCaption
+            End Get
+        End Property
+
+        ' Current value as it is written to the database (empty is NULL)
+        Public ReadOnly Property DbValue() As Object
+            Get
+                If ew_Empty(CurrentValue) Then Return DBNull.Value
+                Select Case FldDataType
+                    Case EW_DATATYPE_NUMBER : Return CInt(CurrentValue)
+                    Case EW_DATATYPE_BOOLEAN : Return Convert.ToString(CurrentValue) = "1"
+                    Case EW_DATATYPE_DATE : Return CDate(CurrentValue)
+                End Select
+                Return Convert.ToString(CurrentValue)
+            End Get
+        End Property
+
+        ' Options of a lookup field: ordered dictionaries of key (0) and display value (1)
+        Public Function LookupList() As ArrayList
+            Dim list As New ArrayList
+            Using rs As SqlClient.SqlDataReader = Conn.GetDataReader("SELECT " & FldExpression & ", [" & LookupDisplayField & "] FROM [" & LookupTable & "] ORDER BY [" & LookupDisplayField & "]")
+                While rs.Read()
+                    Dim od As New Specialized.OrderedDictionary
+                    od.Add("Key", rs(0))
+                    od.Add("Display", rs(1))
+                    list.Add(od)
+                End While
+            End Using
+            Return list
+        End Function
+
         ' View value in a list ("&nbsp;" when empty)
         Public ReadOnly Property ListViewValue() As String
             Get
@@ -157,6 +276,12 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Public ReadOnly Property ViewAttributes() As String
             Get
                 Return ew_AttributesString(ViewAttrs)
+            End Get
+        End Property
+
+        Public ReadOnly Property EditAttributes() As String
+            Get
+                Return ew_AttributesString(EditAttrs)
             End Get
         End Property
 

@@ -302,7 +302,7 @@ Namespace ASP
                             ApplicationPhoto_grid.LoadDefaultValues()
                             ApplicationPhoto_grid.RowOldKey = ""
                         End If
-                    ElseIf ApplicationPhoto.CurrentAction = "gridedit" Then
+                    Else
                         ApplicationPhoto_grid.LoadRowValues(ApplicationPhoto_grid.Recordset)
                     End If
                     ' RowType 1 is the read-only layout; gridadd always uses 2, and gridedit picks

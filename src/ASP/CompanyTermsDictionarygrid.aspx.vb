@@ -229,7 +229,7 @@ End If
           CompanyTermsDictionary_grid.RowOldKey = ""
         End If
       Else
-        If (CompanyTermsDictionary.CurrentAction = "gridedit") Then CompanyTermsDictionary_grid.LoadRowValues(CompanyTermsDictionary_grid.Recordset) ' Load row values
+        CompanyTermsDictionary_grid.LoadRowValues(CompanyTermsDictionary_grid.Recordset) ' Load row values
       End If
       CompanyTermsDictionary.RowType = 1 ' Render view
       If (CompanyTermsDictionary.CurrentAction = "gridadd") Then CompanyTermsDictionary.RowType = 2 ' Render add

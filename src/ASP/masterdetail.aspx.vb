@@ -23,6 +23,13 @@ Namespace ASP
             For Each ctrl As System.Web.UI.Control In parameterContainer.Controls
                 ctrl.RenderControl(__w)
             Next
+            If ew_NotEmpty(ew_Get("grid")) Then
+                __w.Write("<form method=""post"">" & vbCrLf)
+                Server.Execute("~/Admin/" & IO.Path.GetFileName(ew_Get("grid")), __w)
+                __w.Write("<input type=""submit"" name=""btnsubmit"" id=""btnsubmit"" value=""")
+                __w.Write(Language.Phrase("SaveBtn"))
+                __w.Write(""" />" & vbCrLf & "</form>" & vbCrLf)
+            End If
             __w.Write("</body>" & vbCrLf & "</html>" & vbCrLf)
         End Sub
 

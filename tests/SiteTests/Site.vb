@@ -34,6 +34,43 @@ Public Module Site
         Return CInt(Sql("INSERT INTO [" & table & "] (" & columns & ") VALUES (" & names & "); SELECT SCOPE_IDENTITY()", values))
     End Function
 
+    ' Rows of a query, the columns of a row joined by "|"
+    Public Function Rows(text As String, ParamArray values() As Object) As List(Of String)
+        Dim result As New List(Of String)
+        Using c As New SqlConnection(ConnectionString)
+            c.Open()
+            Dim cmd As New SqlCommand(text, c)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Using rs = cmd.ExecuteReader()
+                While rs.Read()
+                    result.Add(String.Join("|", Enumerable.Range(0, rs.FieldCount).Select(Function(i) Convert.ToString(rs(i)))))
+                End While
+            End Using
+        End Using
+        Return result
+    End Function
+
+    ' The fields a browser posts from a page's form: inputs (checkboxes when checked), the
+    ' selected options and the text areas
+    Public Function FormFields(html As String) As Dictionary(Of String, String)
+        Dim fields As New Dictionary(Of String, String)
+        Dim attr = Function(tag As String, name As String) Text.RegularExpressions.Regex.Match(tag, "\b" & name & "=""([^""]*)""").Groups(1).Value
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(html, "<input [^>]*>")
+            Dim name = attr(m.Value, "name")
+            If name = "" OrElse name.Contains("$rowindex$") OrElse attr(m.Value, "type") = "checkbox" AndAlso Not m.Value.Contains("checked") Then Continue For
+            fields(name) = Net.WebUtility.HtmlDecode(attr(m.Value, "value"))
+        Next
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(html, "<select id=""[^""]*"" name=""([^""$]*)""[^>]*>(.*?)</select>", Text.RegularExpressions.RegexOptions.Singleline)
+            fields(m.Groups(1).Value) = Text.RegularExpressions.Regex.Match(m.Groups(2).Value, "value=""([^""]*)"" selected").Groups(1).Value
+        Next
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(html, "<textarea name=""([^""$]*)""[^>]*>(.*?)</textarea>", Text.RegularExpressions.RegexOptions.Singleline)
+            fields(m.Groups(1).Value) = Net.WebUtility.HtmlDecode(m.Groups(2).Value)
+        Next
+        Return fields
+    End Function
+
     Public Function Unique(prefix As String) As String
         Return prefix & Guid.NewGuid().ToString("N").Substring(0, 10)
     End Function
@@ -87,6 +124,16 @@ Public Class Browser
             pairs.Add(New KeyValuePair(Of String, String)(fields(i), fields(i + 1)))
         Next
         Return client.PostAsync(BaseUrl & page, New FormUrlEncodedContent(pairs)).Result
+    End Function
+
+    ' Post the form of html as a browser would, with some fields changed ("name", "value", ...)
+    Public Function Submit(page As String, html As String, ParamArray changes() As String) As String
+        Dim fields = FormFields(html)
+        For i = 0 To changes.Length - 1 Step 2
+            fields(changes(i)) = changes(i + 1)
+        Next
+        Dim content As New FormUrlEncodedContent(fields)
+        Return client.PostAsync(BaseUrl & page, content).Result.Content.ReadAsStringAsync().Result
     End Function
 
     Public Function Text(page As String) As String
