@@ -21,6 +21,8 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     Public Property CompanyApplicationServices As cCompanyApplicationServices
     Public Property CompanyFAQ As cCompanyFAQ
     Public Property ApplicationPhoto As cApplicationPhoto
+    Public Property CompanyTerms As cCompanyTerms
+    Public Property CompanyTermsDictionary As cCompanyTermsDictionary
 
     '
     ' Per-request state, kept in HttpContext.Items so that requests never share it

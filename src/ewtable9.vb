@@ -195,6 +195,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Public LookupDisplayField As String
         Public Required As Boolean = False
         Public Visible As Boolean = True
+        Public [ReadOnly] As Boolean = False
         Public Sort As String = ""
         Public CurrentValue As Object
         Public OldValue As Object
@@ -245,9 +246,14 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Get
         End Property
 
-        ' Options of a lookup field: ordered dictionaries of key (0) and display value (1)
+        ' Options of a lookup field: ordered dictionaries of key (0) and display value (1), the
+        ' first one empty
         Public Function LookupList() As ArrayList
             Dim list As New ArrayList
+            Dim empty As New Specialized.OrderedDictionary
+            empty.Add("Key", "")
+            empty.Add("Display", Language.Phrase("PleaseSelect"))
+            list.Add(empty)
             Using rs As SqlClient.SqlDataReader = Conn.GetDataReader("SELECT " & FldExpression & ", [" & LookupDisplayField & "] FROM [" & LookupTable & "] ORDER BY [" & LookupDisplayField & "]")
                 While rs.Read()
                     Dim od As New Specialized.OrderedDictionary

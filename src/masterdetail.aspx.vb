@@ -60,7 +60,7 @@ Public Class masterdetail
             Page_Load()
         End Sub
 
-        ' Load the master record and add its control
+        ' Load the master record and add its control, if the table has one
         Public Sub Page_Main()
             Dim sMaster As String = ew_Get("showmaster")
             Select Case sMaster
@@ -79,6 +79,9 @@ Public Class masterdetail
                 Case "CompanyFAQ"
                     ParentPage.CompanyFAQ = New cCompanyFAQ(Me)
                     m_Table = ParentPage.CompanyFAQ
+                Case "CompanyTerms"
+                    ParentPage.CompanyTerms = New cCompanyTerms(Me)
+                    m_Table = ParentPage.CompanyTerms
                 Case Else
                     Return
             End Select
@@ -90,7 +93,7 @@ Public Class masterdetail
                 m_Table.LoadRowValues(rs)
             End Using
             m_Table.RenderViewValues()
-            ParentPage.Controls.Add(ParentPage.LoadControl(sMaster & "master.ascx"))
+            If IO.File.Exists(HttpContext.Current.Server.MapPath(sMaster & "master.ascx")) Then ParentPage.Controls.Add(ParentPage.LoadControl(sMaster & "master.ascx"))
         End Sub
 
     End Class

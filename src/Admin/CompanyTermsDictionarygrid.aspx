@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="true" CodeFile="CompanyTermsDictionarygrid.aspx.vb" Inherits="CompanyTermsDictionarygrid" CodePage="65001" %>
