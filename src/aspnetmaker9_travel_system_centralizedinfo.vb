@@ -23,6 +23,13 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     Public Property ApplicationPhoto As cApplicationPhoto
     Public Property CompanyTerms As cCompanyTerms
     Public Property CompanyTermsDictionary As cCompanyTermsDictionary
+    Public Property CompanyDictionary As cCompanyDictionary
+    Public Property ApplicationDetails As cApplicationDetails
+    Public Property CompanyApplicationServices_Archive As cCompanyApplicationServices_Archive
+
+    ' Global page loading event
+    Public Sub Page_Loading()
+    End Sub
 
     '
     ' Per-request state, kept in HttpContext.Items so that requests never share it

@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="true" Inherits="ASP.CompanyDictionarygrid" CodePage="65001" %>
