@@ -26,6 +26,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     Public Property CompanyDictionary As cCompanyDictionary
     Public Property ApplicationDetails As cApplicationDetails
     Public Property CompanyApplicationServices_Archive As cCompanyApplicationServices_Archive
+    Public Property SocialNetwork As cSocialNetwork
 
     ' Global page loading event
     Public Sub Page_Loading()
