@@ -38,9 +38,7 @@ Public Class ewbv9
         Public Sub New(ByVal APage As AspNetMaker9_Travel_System_Centralized)
             If Language Is Nothing Then Language = New cLanguage(Me)
             ' The table object named by tbl and its blob field named by fld
-            Dim tableType As Type = GetType(AspNetMaker9_Travel_System_Centralized).GetNestedType("c" & ew_Get("tbl"))
-            Dim table As cTable = Nothing
-            If tableType IsNot Nothing AndAlso tableType.IsSubclassOf(GetType(cTable)) Then table = Activator.CreateInstance(tableType, Me)
+            Dim table As cTable = ew_CreateTable(ew_Get("tbl"), Me)
             Dim blob As cField = Nothing
             If table IsNot Nothing Then blob = table.Fields.Find(Function(fld) fld.FldName = ew_Get("fld") AndAlso fld.FldDataType = EW_DATATYPE_BLOB)
             Init(APage, table, blob)

@@ -19,6 +19,13 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Return sAtt
     End Function
 
+    ' The table object of a table (Nothing if there is none)
+    Public Shared Function ew_CreateTable(ByVal tbl As String, ByVal APage As AspNetMakerPage) As cTable
+        Dim tableType As Type = GetType(AspNetMaker9_Travel_System_Centralized).GetNestedType("c" & tbl)
+        If tableType Is Nothing OrElse Not tableType.IsSubclassOf(GetType(cTable)) Then Return Nothing
+        Return Activator.CreateInstance(tableType, APage)
+    End Function
+
     '
     ' Table
     '
@@ -246,15 +253,15 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Get
         End Property
 
-        ' Options of a lookup field: ordered dictionaries of key (0) and display value (1), the
-        ' first one empty
-        Public Function LookupList() As ArrayList
+        ' Options of a lookup field whose display value starts with q: ordered dictionaries of key
+        ' (0) and display value (1), the first one empty
+        Public Function LookupList(Optional ByVal q As String = "") As ArrayList
             Dim list As New ArrayList
             Dim empty As New Specialized.OrderedDictionary
             empty.Add("Key", "")
             empty.Add("Display", Language.Phrase("PleaseSelect"))
             list.Add(empty)
-            Using rs As SqlClient.SqlDataReader = Conn.GetDataReader("SELECT " & FldExpression & ", [" & LookupDisplayField & "] FROM [" & LookupTable & "] ORDER BY [" & LookupDisplayField & "]")
+            Using rs As SqlClient.SqlDataReader = Conn.GetDataReader("SELECT " & FldExpression & ", [" & LookupDisplayField & "] FROM [" & LookupTable & "] WHERE [" & LookupDisplayField & "] LIKE @p0 ORDER BY [" & LookupDisplayField & "]", q & "%")
                 While rs.Read()
                     Dim od As New Specialized.OrderedDictionary
                     od.Add("Key", rs(0))
