@@ -26,17 +26,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
 
         ' Page_Init
         Public Sub Page_Init()
-            Security = New cAdvancedSecurity(Me)
-            If Not Security.IsLoggedIn() Then Security.AutoLogin()
-            If Not Security.IsLoggedIn() Then
-                Security.SaveLastUrl()
-                Page_Terminate("login.aspx")
-            End If
-            Security.LoadCurrentUserLevel(m_TableName)
-            If Not Security.CanList Then ' List permission
-                Page_Terminate("")
-                ew_End()
-            End If
+            CheckSecurity(m_TableName)
             Page_Load()
         End Sub
 

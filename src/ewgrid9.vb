@@ -47,17 +47,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
 
         ' Page_Init
         Public Sub Page_Init()
-            Security = New cAdvancedSecurity(Me)
-            If Not Security.IsLoggedIn() Then Security.AutoLogin()
-            If Not Security.IsLoggedIn() Then
-                Security.SaveLastUrl()
-                Page_Terminate("login.aspx")
-            End If
-            Security.LoadCurrentUserLevel(m_TableName)
-            If Not Security.CanList Then ' List permission
-                Page_Terminate("")
-                ew_End()
-            End If
+            CheckSecurity(m_TableName)
             ObjForm = New cFormObj()
             Page_Load()
         End Sub
@@ -104,7 +94,8 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             Dim sErrors As String = ""
             For i As Integer = 1 To nRows
                 ObjForm.Index = i
-                If RowOfForm() = "" OrElse RowOfForm() = "delete" Then Continue For
+                Dim sRowAction As String = RowOfForm()
+                If sRowAction = "" OrElse sRowAction = "delete" Then Continue For
                 RestoreCurrentRowFormValues(i)
                 For Each fld As cField In m_Table.Fields
                     If fld Is m_Table.KeyField Then Continue For

@@ -54,17 +54,7 @@ Public Class ewlookup9
 
         ' Page_Init
         Public Sub Page_Init()
-            Security = New cAdvancedSecurity(Me)
-            If Not Security.IsLoggedIn() Then Security.AutoLogin()
-            If Not Security.IsLoggedIn() Then
-                Security.SaveLastUrl()
-                Page_Terminate("login.aspx")
-            End If
-            Security.LoadCurrentUserLevel(m_TableName)
-            If Not Security.CanList Then ' List permission of the lookup table
-                Page_Terminate("")
-                ew_End()
-            End If
+            CheckSecurity(m_TableName) ' list right of the lookup table
             Page_Load()
         End Sub
 

@@ -209,6 +209,23 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             ew_Session(EW_PROJECT_NAME & "_Failure_Message") = ""
         End Sub
 
+        ' Send a user who is not logged in (after trying auto login) to login.aspx; with a table,
+        ' end the response unless the user may list it
+        Protected Sub CheckSecurity(Optional ByVal Table As String = Nothing)
+            Security = New cAdvancedSecurity(Me)
+            If Not Security.IsLoggedIn() Then Security.AutoLogin()
+            If Not Security.IsLoggedIn() Then
+                Security.SaveLastUrl()
+                Page_Terminate("login.aspx")
+            End If
+            If Table Is Nothing Then Return
+            Security.LoadCurrentUserLevel(Table)
+            If Not Security.CanList Then ' List permission
+                Page_Terminate("")
+                ew_End()
+            End If
+        End Sub
+
         Public Sub Dispose()
             Page_Terminate("")
         End Sub

@@ -51,12 +51,7 @@ Public Class masterdetail
 
         ' Page_Init
         Public Sub Page_Init()
-            Security = New cAdvancedSecurity(Me)
-            If Not Security.IsLoggedIn() Then Security.AutoLogin()
-            If Not Security.IsLoggedIn() Then
-                Security.SaveLastUrl()
-                Page_Terminate("login.aspx")
-            End If
+            CheckSecurity()
             Page_Load()
         End Sub
 
