@@ -14,12 +14,6 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             Return Convert.ToString(ew_Session(EW_SESSION_STATUS)) = "login"
         End Function
 
-        Public ReadOnly Property CurrentUserName() As String
-            Get
-                Return Convert.ToString(ew_Session(EW_SESSION_USER_NAME))
-            End Get
-        End Property
-
         Public ReadOnly Property CurrentUserLevelID() As Integer
             Get
                 Return ew_ConvertToInt(ew_Session(EW_SESSION_USER_LEVEL_ID))

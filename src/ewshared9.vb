@@ -18,7 +18,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     Public Const EW_ALLOW_EDIT As Integer = 4
     Public Const EW_ALLOW_LIST As Integer = 8
     Public Const EW_ALLOW_VIEW As Integer = 16
-    Public Const EW_ALLOW_ALL As Integer = 31
+    Public Const EW_ALLOW_ALL As Integer = EW_ALLOW_ADD Or EW_ALLOW_DELETE Or EW_ALLOW_EDIT Or EW_ALLOW_LIST Or EW_ALLOW_VIEW
 
     ' Session variable
     Public Shared Property ew_Session(ByVal name As String) As Object

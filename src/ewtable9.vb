@@ -57,7 +57,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         ' Add a field; the first one added is the key. A lookup field shows the display field of
         ' the row of the lookup table that has the same key name.
         Protected Function AddField(ByVal AFldName As String, ByVal AFldDataType As Integer, Optional ByVal ALookupTable As String = "", Optional ByVal ALookupDisplayField As String = "") As cField
-            Dim fld As New cField(TableVar, AFldName, AFldDataType)
+            Dim fld As New cField(AFldName, AFldDataType)
             fld.LookupTable = ALookupTable
             fld.LookupDisplayField = ALookupDisplayField
             If KeyField Is Nothing Then KeyField = fld
@@ -194,7 +194,6 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
     ' Field
     '
     Public Class cField
-        Public TblVar As String
         Public FldName As String
         Public FldExpression As String
         Public FldDataType As Integer
@@ -214,8 +213,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Public EditAttrs As New Hashtable
         Public LinkAttrs As New Hashtable
 
-        Public Sub New(ByVal ATblVar As String, ByVal AFldName As String, ByVal AFldDataType As Integer)
-            TblVar = ATblVar
+        Public Sub New(ByVal AFldName As String, ByVal AFldDataType As Integer)
             FldName = AFldName
             FldExpression = "[" & AFldName & "]"
             FldDataType = AFldDataType
