@@ -313,8 +313,8 @@ Public Class City_Photo_bv
                 If ew_NotEmpty(rs("Photo")) Then
                     HttpContext.Current.Response.AddHeader("Content-Disposition", "attachment; filename=""" & Convert.ToString(rs("Photo")) & """")
                 End If
-                ' Starts as an empty array so a NULL photo still gives a valid empty BinaryWrite
-                ' and skips resizing.
+                ' Starts as an empty array so a NULL photo skips resizing and writes nothing,
+                ' leaving the response body empty.
                 arFldData = New Byte(-1) {}
                 If Not IsDBNull(rs("Photo")) Then
                     arFldData = DirectCast(rs("Photo"), Byte())
@@ -323,7 +323,7 @@ Public Class City_Photo_bv
                 If bResize AndAlso arFldData.Length > 0 Then
                     ew_ResizeBinary(arFldData, nThumbnailWidth, nThumbnailHeight, nInterpolation)
                 End If
-                HttpContext.Current.Response.BinaryWrite(arFldData)
+                If arFldData.Length > 0 Then HttpContext.Current.Response.BinaryWrite(arFldData)
             End If
             rs.Close()
             rs.Dispose()

@@ -49,7 +49,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                     If ew_Get("showthumbnail") = "1" AndAlso arFldData.Length > 0 Then
                         ew_ResizeBinary(arFldData, nThumbnailWidth, nThumbnailHeight, nInterpolation)
                     End If
-                    HttpContext.Current.Response.BinaryWrite(arFldData)
+                    If arFldData.Length > 0 Then HttpContext.Current.Response.BinaryWrite(arFldData)
                 End If
             End Using
         End Sub

@@ -20,6 +20,8 @@ Public Class BlobViewTests
         Dim admin = Browser.Admin()
         Assert.Equal(photo, admin.Bytes(page))
         Assert.Equal(New Drawing.Size(10, 20), ImageSize(admin.Bytes(page & "&showthumbnail=1&thumbnailheight=20")))
+        Dim noPhoto = "ApplicationDetails_Photo_bv.aspx?DetailsID=" & Insert("ApplicationDetails", "Name_AR", Unique("d"))
+        Assert.Empty(admin.Get(noPhoto).EnsureSuccessStatusCode().Content.ReadAsByteArrayAsync().Result)
     End Sub
 
     <Fact>

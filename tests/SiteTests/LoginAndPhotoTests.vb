@@ -13,6 +13,8 @@ Public Class LoginAndPhotoTests
         Dim back = browser.Login(NewUser(-1))
         Assert.Contains(page, back.RequestMessage.RequestUri.PathAndQuery)
         Assert.Equal(photo, back.Content.ReadAsByteArrayAsync().Result)
+        Dim noPhoto = "City_Photo_bv.aspx?CityID=" & Insert("City", "Name", Unique("c"))
+        Assert.Empty(browser.Get(noPhoto).EnsureSuccessStatusCode().Content.ReadAsByteArrayAsync().Result)
     End Sub
 
     <Fact>
