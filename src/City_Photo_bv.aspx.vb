@@ -276,23 +276,23 @@ Public Class City_Photo_bv
                 nThumbnailHeight = 0
             Else
                 If ew_Get("thumbnailwidth") <> "" Then
-                    nThumbnailWidth = Convert.ToInt32(ew_Get("thumbnailwidth"))
+                    nThumbnailWidth = ew_ConvertToInt(ew_Get("thumbnailwidth"))
                     If Not IsNumeric(nThumbnailWidth) OrElse ew_ConvertToInt(nThumbnailWidth) < 0 Then
                         nThumbnailWidth = 0
                     End If
                 End If
                 If ew_Get("thumbnailheight") <> "" Then
-                    nThumbnailHeight = Convert.ToInt32(ew_Get("thumbnailheight"))
+                    nThumbnailHeight = ew_ConvertToInt(ew_Get("thumbnailheight"))
                     If Not IsNumeric(nThumbnailHeight) OrElse ew_ConvertToInt(nThumbnailHeight) < 0 Then
                         nThumbnailHeight = 0
                     End If
                 End If
             End If
             If ew_Get("interpolation") <> "" Then
-                nInterpolation = Convert.ToInt32(ew_Get("interpolation"))
+                nInterpolation = ew_ConvertToInt(ew_Get("interpolation"))
                 ' Only 0, 1 and 2 are kept. Anything else, or a missing value, becomes 1, for
                 ' example interpolation=5 gives 1.
-                If Not (IsNumeric(nInterpolation) AndAlso ew_ConvertToInt(nInterpolation) >= 0) OrElse ew_ConvertToInt(nInterpolation) > 2 Then
+                If Not (IsNumeric(ew_Get("interpolation")) AndAlso nInterpolation >= 0) OrElse nInterpolation > 2 Then
                     nInterpolation = 1
                 End If
             Else
