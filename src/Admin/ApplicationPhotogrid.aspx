@@ -1,1 +1,1 @@
-<%@ Page Language="VB" AutoEventWireup="true" CodeFile="ApplicationPhoto_gridphp.aspx.vb" Inherits="ApplicationPhotogrid" CodePage="65001" %>
+<%@ Page Language="VB" AutoEventWireup="true" CodeFile="ApplicationPhotogrid.aspx.vb" Inherits="ApplicationPhotogrid" CodePage="65001" %>
