@@ -42,7 +42,7 @@ Namespace ASP
             __w.Write(vbTab & "</tr>" & vbCrLf & "</thead>" & vbCrLf & "<tbody>" & vbCrLf)
             While ApplicationDetails_grid.Recordset.Read()
                 ApplicationDetails_grid.LoadRowValues(ApplicationDetails_grid.Recordset)
-                ApplicationDetails.RowType = 1
+                ApplicationDetails.RowType = EW_ROWTYPE_VIEW
                 ApplicationDetails_grid.RenderRow()
                 __w.Write(vbTab & "<tr>" & vbCrLf)
                 __w.Write(vbTab & vbTab & "<td")

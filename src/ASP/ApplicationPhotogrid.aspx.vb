@@ -307,8 +307,8 @@ Namespace ASP
                     End If
                     ' RowType 1 is the read-only layout; gridadd always uses 2, and gridedit picks
                     ' 2 or 3 below.
-                    ApplicationPhoto.RowType = 1
-                    If ApplicationPhoto.CurrentAction = "gridadd" Then ApplicationPhoto.RowType = 2
+                    ApplicationPhoto.RowType = EW_ROWTYPE_VIEW
+                    If ApplicationPhoto.CurrentAction = "gridadd" Then ApplicationPhoto.RowType = EW_ROWTYPE_ADD
                     ' Posted values are put back into a gridadd row only after a cancelled event,
                     ' and only when the row was not posted as blank (k_blankrow). A blank row
                     ' keeps its defaults.
@@ -320,25 +320,25 @@ Namespace ASP
                         ' In gridedit, a row posted with action "insert" renders with the insert
                         ' layout (RowType 2, with o-fields). All other rows use the edit layout.
                         If ApplicationPhoto_grid.RowAction = "insert" Then
-                            ApplicationPhoto.RowType = 2
+                            ApplicationPhoto.RowType = EW_ROWTYPE_ADD
                         Else
-                            ApplicationPhoto.RowType = 3
+                            ApplicationPhoto.RowType = EW_ROWTYPE_EDIT
                         End If
                     End If
                     If ApplicationPhoto.CurrentAction = "gridedit" Then
-                        If ApplicationPhoto.RowType = 3 OrElse ApplicationPhoto.RowType = 2 Then
+                        If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT OrElse ApplicationPhoto.RowType = EW_ROWTYPE_ADD Then
                             If ApplicationPhoto.EventCancelled Then ApplicationPhoto_grid.RestoreCurrentRowFormValues(ApplicationPhoto_grid.RowIndex)
                         End If
                     End If
                     ' EditRowCnt counts only rows rendered with RowType 3; insert rows in gridedit
                     ' are not counted.
-                    If ApplicationPhoto.RowType = 3 Then
+                    If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                         ApplicationPhoto_grid.EditRowCnt += 1
                     End If
                     ' For action "F", every row is refilled from the posted form whether or not
                     ' the event was cancelled.
                     If ApplicationPhoto.CurrentAction = "F" Then ApplicationPhoto_grid.RestoreCurrentRowFormValues(ApplicationPhoto_grid.RowIndex)
-                    If ApplicationPhoto.RowType = 2 OrElse ApplicationPhoto.RowType = 3 Then
+                    If ApplicationPhoto.RowType = EW_ROWTYPE_ADD OrElse ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                         If ApplicationPhoto.CurrentAction = "edit" Then
                             ew_SetAttr(ApplicationPhoto.RowAttrs, Nothing)
                             ApplicationPhoto.CssClass = "ewTableEditRow"
@@ -369,7 +369,7 @@ Namespace ASP
                             __w.Write(vbCrLf & vbTab & vbTab & "<td")
                             __w.Write(ApplicationPhoto.ApplicationID.CellAttributes)
                             __w.Write(">" & vbCrLf)
-                            If ApplicationPhoto.RowType = 2 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_ADD Then
                                 ' When ApplicationID has a SessionValue, the value is fixed. It is
                                 ' shown as text and posted through a hidden x-field rather than a
                                 ' select, so the user cannot change it.
@@ -434,7 +434,7 @@ Namespace ASP
                                 __w.Write(ew_HtmlEncode(ApplicationPhoto.ApplicationID.OldValue))
                                 __w.Write(""" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 3 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                                 If ew_NotEmpty(ApplicationPhoto.ApplicationID.SessionValue) Then
                                     __w.Write(vbCrLf & "<div")
                                     __w.Write(ApplicationPhoto.ApplicationID.ViewAttributes)
@@ -479,7 +479,7 @@ Namespace ASP
                                     __w.Write(vbCrLf & "</select>" & vbCrLf)
                                 End If
                             End If
-                            If ApplicationPhoto.RowType = 1 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_VIEW Then
                                 __w.Write(vbCrLf & "<div")
                                 __w.Write(ApplicationPhoto.ApplicationID.ViewAttributes)
                                 __w.Write(">")
@@ -505,7 +505,7 @@ Namespace ASP
                             __w.Write(""" id=""")
                             __w.Write(ApplicationPhoto_grid.PageObjName & "_row_" & ApplicationPhoto_grid.RowCnt)
                             __w.Write("""></a>" & vbCrLf)
-                            If ApplicationPhoto.RowType = 2 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_ADD Then
                                 __w.Write(vbCrLf & "<input type=""hidden"" name=""o")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_PhotoID"" id=""o")
@@ -514,7 +514,7 @@ Namespace ASP
                                 __w.Write(ew_HtmlEncode(ApplicationPhoto.PhotoID.OldValue))
                                 __w.Write(""" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 3 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                                 __w.Write(vbCrLf & "<input type=""hidden"" name=""x")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_PhotoID"" id=""x")
@@ -529,7 +529,7 @@ Namespace ASP
                             __w.Write(vbCrLf & vbTab & vbTab & "<td")
                             __w.Write(ApplicationPhoto.Name_AR.CellAttributes)
                             __w.Write(">" & vbCrLf)
-                            If ApplicationPhoto.RowType = 2 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_ADD Then
                                 __w.Write(vbCrLf & "<input type=""text"" name=""x")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_Name_AR"" id=""x")
@@ -548,7 +548,7 @@ Namespace ASP
                             End If
                             ' Edit rows write the x-field only; there is no o-field for this
                             ' column in RowType 3.
-                            If ApplicationPhoto.RowType = 3 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                                 __w.Write(vbCrLf & "<input type=""text"" name=""x")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_Name_AR"" id=""x")
@@ -559,7 +559,7 @@ Namespace ASP
                                 __w.Write(ApplicationPhoto.Name_AR.EditAttributes)
                                 __w.Write(" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 1 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_VIEW Then
                                 __w.Write(vbCrLf & "<div")
                                 __w.Write(ApplicationPhoto.Name_AR.ViewAttributes)
                                 __w.Write(">")
@@ -584,7 +584,7 @@ Namespace ASP
                             __w.Write(vbCrLf & vbTab & vbTab & "<td")
                             __w.Write(ApplicationPhoto.Name_EN.CellAttributes)
                             __w.Write(">" & vbCrLf)
-                            If ApplicationPhoto.RowType = 2 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_ADD Then
                                 __w.Write(vbCrLf & "<input type=""text"" name=""x")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_Name_EN"" id=""x")
@@ -601,7 +601,7 @@ Namespace ASP
                                 __w.Write(ew_HtmlEncode(ApplicationPhoto.Name_EN.OldValue))
                                 __w.Write(""" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 3 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                                 __w.Write(vbCrLf & "<input type=""text"" name=""x")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_Name_EN"" id=""x")
@@ -612,7 +612,7 @@ Namespace ASP
                                 __w.Write(ApplicationPhoto.Name_EN.EditAttributes)
                                 __w.Write(" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 1 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_VIEW Then
                                 __w.Write(vbCrLf & "<div")
                                 __w.Write(ApplicationPhoto.Name_EN.ViewAttributes)
                                 __w.Write(">")
@@ -637,7 +637,7 @@ Namespace ASP
                             __w.Write(vbCrLf & vbTab & vbTab & "<td")
                             __w.Write(ApplicationPhoto.Sort.CellAttributes)
                             __w.Write(">" & vbCrLf)
-                            If ApplicationPhoto.RowType = 2 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_ADD Then
                                 __w.Write(vbCrLf & "<input type=""text"" name=""x")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_Sort"" id=""x")
@@ -654,7 +654,7 @@ Namespace ASP
                                 __w.Write(ew_HtmlEncode(ApplicationPhoto.Sort.OldValue))
                                 __w.Write(""" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 3 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                                 __w.Write(vbCrLf & "<input type=""text"" name=""x")
                                 __w.Write(ApplicationPhoto_grid.RowIndex)
                                 __w.Write("_Sort"" id=""x")
@@ -665,7 +665,7 @@ Namespace ASP
                                 __w.Write(ApplicationPhoto.Sort.EditAttributes)
                                 __w.Write(" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 1 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_VIEW Then
                                 __w.Write(vbCrLf & "<div")
                                 __w.Write(ApplicationPhoto.Sort.ViewAttributes)
                                 __w.Write(">")
@@ -690,7 +690,7 @@ Namespace ASP
                             __w.Write(vbCrLf & vbTab & vbTab & "<td")
                             __w.Write(ApplicationPhoto.Show.CellAttributes)
                             __w.Write(">" & vbCrLf)
-                            If ApplicationPhoto.RowType = 2 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_ADD Then
                                 ' The checkbox posts "1" only when ticked. Browsers send nothing
                                 ' for an unticked box, so the server sees a missing value, not
                                 ' "0".
@@ -714,7 +714,7 @@ Namespace ASP
                                 __w.Write(ew_HtmlEncode(ApplicationPhoto.Show.OldValue))
                                 __w.Write(""" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 3 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_EDIT Then
                                 If ew_SameStr(ApplicationPhoto.Show.CurrentValue, "1") Then
                                     selwrk = " checked=""checked"""
                                 Else
@@ -729,7 +729,7 @@ Namespace ASP
                                 __w.Write(ApplicationPhoto.Show.EditAttributes)
                                 __w.Write(" />" & vbCrLf)
                             End If
-                            If ApplicationPhoto.RowType = 1 Then
+                            If ApplicationPhoto.RowType = EW_ROWTYPE_VIEW Then
                                 ' The view checkbox is disabled, and disabled controls are not
                                 ' posted. The hidden x{n}_Show field that follows carries the
                                 ' value instead.
@@ -779,7 +779,7 @@ Namespace ASP
                     ApplicationPhoto.RowAttrs("data-rowindex") = ApplicationPhoto_grid.RowIndex
                     ApplicationPhoto.RowAttrs("id") = "r" & ApplicationPhoto_grid.RowIndex & "_ApplicationPhoto"
                 End If
-                ApplicationPhoto.RowType = 2
+                ApplicationPhoto.RowType = EW_ROWTYPE_ADD
                 ApplicationPhoto_grid.RenderRow()
                 ApplicationPhoto_grid.RenderListOptions()
                 ' This runs after RowAttrs received "r$rowindex$_ApplicationPhoto" and after

@@ -54,7 +54,7 @@ Namespace ASP
             __w.Write(vbTab & "</tr>" & vbCrLf & "</thead>" & vbCrLf & "<tbody>" & vbCrLf)
             While CompanyApplicationServices_Archive_grid.Recordset.Read()
                 CompanyApplicationServices_Archive_grid.LoadRowValues(CompanyApplicationServices_Archive_grid.Recordset)
-                CompanyApplicationServices_Archive.RowType = 1
+                CompanyApplicationServices_Archive.RowType = EW_ROWTYPE_VIEW
                 CompanyApplicationServices_Archive_grid.RenderRow()
                 __w.Write(vbTab & "<tr>" & vbCrLf)
                 __w.Write(vbTab & vbTab & "<td")

@@ -54,7 +54,7 @@ Namespace ASP
             __w.Write(vbTab & "</tr>" & vbCrLf & "</thead>" & vbCrLf & "<tbody>" & vbCrLf)
             While CompanyDictionary_grid.Recordset.Read()
                 CompanyDictionary_grid.LoadRowValues(CompanyDictionary_grid.Recordset)
-                CompanyDictionary.RowType = 1
+                CompanyDictionary.RowType = EW_ROWTYPE_VIEW
                 CompanyDictionary_grid.RenderRow()
                 __w.Write(vbTab & "<tr>" & vbCrLf)
                 __w.Write(vbTab & vbTab & "<td")

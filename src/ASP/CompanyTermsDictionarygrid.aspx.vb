@@ -231,8 +231,8 @@ End If
       Else
         CompanyTermsDictionary_grid.LoadRowValues(CompanyTermsDictionary_grid.Recordset) ' Load row values
       End If
-      CompanyTermsDictionary.RowType = 1 ' Render view
-      If (CompanyTermsDictionary.CurrentAction = "gridadd") Then CompanyTermsDictionary.RowType = 2 ' Render add
+      CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW ' Render view
+      If (CompanyTermsDictionary.CurrentAction = "gridadd") Then CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD ' Render add
       ' A failed insert redisplays what the user typed. Rows posted as blank are not restored.
       If (CompanyTermsDictionary.CurrentAction = "gridadd") AndAlso (CompanyTermsDictionary.EventCancelled) AndAlso Not ObjForm.HasValue("k_blankrow") Then ' Insert failed
         CompanyTermsDictionary_grid.RestoreCurrentRowFormValues(CompanyTermsDictionary_grid.RowIndex) ' Restore form values
@@ -244,16 +244,16 @@ End If
                 CompanyTermsDictionary_grid.RestoreCurrentRowFormValues(CompanyTermsDictionary_grid.RowIndex) ' Restore form values
             End If
             If CompanyTermsDictionary_grid.RowAction = "insert" Then
-                CompanyTermsDictionary.RowType = 2 ' Render add
+                CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD ' Render add
             Else
-                CompanyTermsDictionary.RowType = 3 ' Render edit
+                CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT ' Render edit
             End If
         End If
-      If (CompanyTermsDictionary.CurrentAction = "gridedit") AndAlso (CompanyTermsDictionary.RowType = 3 OrElse CompanyTermsDictionary.RowType = 2) AndAlso CompanyTermsDictionary.EventCancelled Then ' Update failed
+      If (CompanyTermsDictionary.CurrentAction = "gridedit") AndAlso (CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT OrElse CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD) AndAlso CompanyTermsDictionary.EventCancelled Then ' Update failed
         CompanyTermsDictionary_grid.RestoreCurrentRowFormValues(CompanyTermsDictionary_grid.RowIndex) ' Restore form values
       End If
       ' EditRowCnt counts only edit rows, not add rows.
-      If (CompanyTermsDictionary.RowType = 3) Then ' Edit row
+      If (CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT) Then ' Edit row
         CompanyTermsDictionary_grid.EditRowCnt += 1
       End If
         ' In action "F" every row shows the posted form values rather than stored data.
@@ -261,7 +261,7 @@ End If
             CompanyTermsDictionary_grid.RestoreCurrentRowFormValues(CompanyTermsDictionary_grid.RowIndex) ' Restore form values
         End If
       ' Set up row id / data-rowindex
-      If (CompanyTermsDictionary.RowType = 2) OrElse (CompanyTermsDictionary.RowType = 3) Then
+      If (CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD) OrElse (CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT) Then
         If CompanyTermsDictionary.CurrentAction = "edit" Then
           ew_SetAttr(CompanyTermsDictionary.RowAttrs, Nothing)
           CompanyTermsDictionary.CssClass = "ewTableEditRow"
@@ -288,7 +288,7 @@ __w.Write(vbCrLf & vbTab & "<tr" & CompanyTermsDictionary.RowAttributes & ">" & 
 CompanyTermsDictionary_grid.ListOptions.Render("body", "left")
 If CompanyTermsDictionary.CompanyTermsID.Visible Then ' CompanyTermsID 
 __w.Write(vbCrLf & vbTab & vbTab & "<td" & CompanyTermsDictionary.CompanyTermsID.CellAttributes & ">" & vbCrLf)
-If CompanyTermsDictionary.RowType = 2 Then ' Render add
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then ' Render add
 ' When CompanyTermsID has a session value, the field is shown as text with a hidden input. It
 ' cannot be changed in the dropdown.
 If ew_NotEmpty(CompanyTermsDictionary.CompanyTermsID.SessionValue) Then
@@ -319,7 +319,7 @@ End If
 ' the two be compared per row.
 __w.Write(vbCrLf & "<input type=""hidden"" name=""o" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" id=""o" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.CompanyTermsID.OldValue) & """ />" & vbCrLf)
 End If
-If CompanyTermsDictionary.RowType = 3 Then ' Render edit
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then ' Render edit
 If ew_NotEmpty(CompanyTermsDictionary.CompanyTermsID.SessionValue) Then
 __w.Write(vbCrLf & "<div" & CompanyTermsDictionary.CompanyTermsID.ViewAttributes & ">" & CompanyTermsDictionary.CompanyTermsID.ListViewValue & "</div>" & vbCrLf & "<input type=""hidden"" id=""x" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" name=""x" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.CompanyTermsID.CurrentValue) & """>" & vbCrLf)
 Else
@@ -342,7 +342,7 @@ If emptywrk Then CompanyTermsDictionary.CompanyTermsID.OldValue = ""
 __w.Write(vbCrLf & "</select>" & vbCrLf)
 End If
 End If
-If CompanyTermsDictionary.RowType = 1 Then ' Render view
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW Then ' Render view
 __w.Write(vbCrLf & "<div" & CompanyTermsDictionary.CompanyTermsID.ViewAttributes & ">" & CompanyTermsDictionary.CompanyTermsID.ListViewValue & "</div>" & vbCrLf & "<input type=""hidden"" name=""x" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" id=""x" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.CompanyTermsID.CurrentValue) & """ />" & vbCrLf & "<input type=""hidden"" name=""o" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" id=""o" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.CompanyTermsID.OldValue) & """ />" & vbCrLf)
 End If
 ' The anchor uses RowCnt, the display position, not RowIndex.
@@ -350,17 +350,17 @@ __w.Write(vbCrLf & "<a name=""" & CompanyTermsDictionary_grid.PageObjName & "_ro
 ' DictionaryID has no visible column. Add rows post its old value and edit rows post its current
 ' value, both inside the CompanyTermsID cell. If CompanyTermsID is hidden, DictionaryID is not
 ' posted.
-If CompanyTermsDictionary.RowType = 2 Then
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then
 __w.Write(vbCrLf & "<input type=""hidden"" name=""o" & CompanyTermsDictionary_grid.RowIndex & "_DictionaryID"" id=""o" & CompanyTermsDictionary_grid.RowIndex & "_DictionaryID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.DictionaryID.OldValue) & """ />" & vbCrLf)
 End If
-If CompanyTermsDictionary.RowType = 3 Then
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then
 __w.Write(vbCrLf & "<input type=""hidden"" name=""x" & CompanyTermsDictionary_grid.RowIndex & "_DictionaryID"" id=""x" & CompanyTermsDictionary_grid.RowIndex & "_DictionaryID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.DictionaryID.CurrentValue) & """ />" & vbCrLf)
 End If
 __w.Write(vbCrLf & "</td>" & vbCrLf & vbTab)
 End If ' CompanyTermsID 
 If CompanyTermsDictionary.LanguageID.Visible Then ' LanguageID 
 __w.Write(vbCrLf & vbTab & vbTab & "<td" & CompanyTermsDictionary.LanguageID.CellAttributes & ">" & vbCrLf)
-If CompanyTermsDictionary.RowType = 2 Then ' Render add
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then ' Render add
 __w.Write(vbCrLf & "<select id=""x" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" name=""x" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID""" & CompanyTermsDictionary.LanguageID.EditAttributes & ">" & vbCrLf)
 emptywrk = True
   If ew_IsArrayList(CompanyTermsDictionary.LanguageID.EditValue) Then
@@ -379,7 +379,7 @@ __w.Write(vbCrLf & "<option value=""" & ew_HtmlEncode(odwrk(0)) & """" & selwrk 
 If emptywrk Then CompanyTermsDictionary.LanguageID.OldValue = ""
 __w.Write(vbCrLf & "</select>" & vbCrLf & "<input type=""hidden"" name=""o" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" id=""o" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.LanguageID.OldValue) & """ />" & vbCrLf)
 End If
-If CompanyTermsDictionary.RowType = 3 Then ' Render edit
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then ' Render edit
 __w.Write(vbCrLf & "<select id=""x" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" name=""x" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID""" & CompanyTermsDictionary.LanguageID.EditAttributes & ">" & vbCrLf)
 emptywrk = True
   If ew_IsArrayList(CompanyTermsDictionary.LanguageID.EditValue) Then
@@ -398,14 +398,14 @@ __w.Write(vbCrLf & "<option value=""" & ew_HtmlEncode(odwrk(0)) & """" & selwrk 
 If emptywrk Then CompanyTermsDictionary.LanguageID.OldValue = ""
 __w.Write(vbCrLf & "</select>" & vbCrLf)
 End If
-If CompanyTermsDictionary.RowType = 1 Then ' Render view
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW Then ' Render view
 __w.Write(vbCrLf & "<div" & CompanyTermsDictionary.LanguageID.ViewAttributes & ">" & CompanyTermsDictionary.LanguageID.ListViewValue & "</div>" & vbCrLf & "<input type=""hidden"" name=""x" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" id=""x" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.LanguageID.CurrentValue) & """ />" & vbCrLf & "<input type=""hidden"" name=""o" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" id=""o" & CompanyTermsDictionary_grid.RowIndex & "_LanguageID"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.LanguageID.OldValue) & """ />" & vbCrLf)
 End If
 __w.Write(vbCrLf & "</td>" & vbCrLf & vbTab)
 End If ' LanguageID 
 If CompanyTermsDictionary.Terms.Visible Then ' Terms 
 __w.Write(vbCrLf & vbTab & vbTab & "<td" & CompanyTermsDictionary.Terms.CellAttributes & ">" & vbCrLf)
-If CompanyTermsDictionary.RowType = 2 Then ' Render add
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD Then ' Render add
 ' cols and rows here match the 35 and 4 used to size the editor, so the read-only area and the
 ' editor get the same proportions.
 __w.Write(vbCrLf & "<textarea name=""x" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" id=""x" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" cols=""35"" rows=""4""" & CompanyTermsDictionary.Terms.EditAttributes & ">" & CompanyTermsDictionary.Terms.EditValue & "</textarea>" & vbCrLf & "<script type=""text/javascript"">" & vbCrLf & "<!--" & vbCrLf)
@@ -419,7 +419,7 @@ End If
 ' Only add rows post o<row>_Terms. Edit rows write no old value for Terms.
 __w.Write(vbCrLf & "-->" & vbCrLf & "<" & "/script>" & vbCrLf & "<input type=""hidden"" name=""o" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" id=""o" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.Terms.OldValue) & """ />" & vbCrLf)
 End If
-If CompanyTermsDictionary.RowType = 3 Then ' Render edit
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_EDIT Then ' Render edit
 __w.Write(vbCrLf & "<textarea name=""x" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" id=""x" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" cols=""35"" rows=""4""" & CompanyTermsDictionary.Terms.EditAttributes & ">" & CompanyTermsDictionary.Terms.EditValue & "</textarea>" & vbCrLf & "<script type=""text/javascript"">" & vbCrLf & "<!--" & vbCrLf)
 If CompanyTermsDictionary.Terms.ReadOnly Then
 __w.Write(vbCrLf & "new ew_ReadOnlyTextArea('x" & CompanyTermsDictionary_grid.RowIndex & "_Terms', 35*_width_multiplier, 4*_height_multiplier);" & vbCrLf)
@@ -428,7 +428,7 @@ __w.Write("ew_DHTMLEditors.push(new ew_DHTMLEditor(""x" & CompanyTermsDictionary
 End If
 __w.Write(vbCrLf & "-->" & vbCrLf & "<" & "/script>" & vbCrLf)
 End If
-If CompanyTermsDictionary.RowType = 1 Then ' Render view
+If CompanyTermsDictionary.RowType = EW_ROWTYPE_VIEW Then ' Render view
 __w.Write(vbCrLf & "<div" & CompanyTermsDictionary.Terms.ViewAttributes & ">" & CompanyTermsDictionary.Terms.ListViewValue & "</div>" & vbCrLf & "<input type=""hidden"" name=""x" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" id=""x" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.Terms.CurrentValue) & """ />" & vbCrLf & "<input type=""hidden"" name=""o" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" id=""o" & CompanyTermsDictionary_grid.RowIndex & "_Terms"" value=""" & ew_HtmlEncode(CompanyTermsDictionary.Terms.OldValue) & """ />" & vbCrLf)
 End If
 __w.Write(vbCrLf & "</td>" & vbCrLf & vbTab)
@@ -454,7 +454,7 @@ If (CompanyTermsDictionary.CurrentMode = "add" OrElse CompanyTermsDictionary.Cur
     CompanyTermsDictionary.RowAttrs("data-rowindex") = CompanyTermsDictionary_grid.RowIndex
     CompanyTermsDictionary.RowAttrs("id") = "r" & CompanyTermsDictionary_grid.RowIndex & "_CompanyTermsDictionary"
   End If
-  CompanyTermsDictionary.RowType = 2
+  CompanyTermsDictionary.RowType = EW_ROWTYPE_ADD
   ' Render row
   CompanyTermsDictionary_grid.RenderRow()
   ' Render list options
