@@ -122,8 +122,7 @@ Public Class City_Photo_bv
         Public ReadOnly Property PageUrl() As String
             Get
                 ' Ends with "?" so callers can append query parameters straight away.
-                Dim sUrl As String = ew_CurrentPage() & "?"
-                Return sUrl
+                Return ew_CurrentPage() & "?"
             End Get
         End Property
 
@@ -277,13 +276,13 @@ Public Class City_Photo_bv
             Else
                 If ew_Get("thumbnailwidth") <> "" Then
                     nThumbnailWidth = ew_ConvertToInt(ew_Get("thumbnailwidth"))
-                    If Not IsNumeric(nThumbnailWidth) OrElse ew_ConvertToInt(nThumbnailWidth) < 0 Then
+                    If nThumbnailWidth < 0 Then
                         nThumbnailWidth = 0
                     End If
                 End If
                 If ew_Get("thumbnailheight") <> "" Then
                     nThumbnailHeight = ew_ConvertToInt(ew_Get("thumbnailheight"))
-                    If Not IsNumeric(nThumbnailHeight) OrElse ew_ConvertToInt(nThumbnailHeight) < 0 Then
+                    If nThumbnailHeight < 0 Then
                         nThumbnailHeight = 0
                     End If
                 End If
